@@ -14,7 +14,7 @@ Public Class InternetEraserForm
         ReDim Shreder.Pass(0)
         Shreder.Pass(0).ByteCount = 0
         Shreder.Pass(0).Bytes = Nothing
-        Shreder.Pass(0).Type = Shredder.PassType.Random
+        Shreder.Pass(0).Type = Shredder.PassType.RandomData
         ' Marquee shows activity without a measurable percentage; it is set back to Continuous at
         ' the end.
         ProgressBar1.Style = ProgressBarStyle.Marquee

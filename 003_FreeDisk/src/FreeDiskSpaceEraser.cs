@@ -44,12 +44,11 @@ namespace FreeDisk
 						var item = enumerator.Current;
 						try
 						{
-							// RootDirectory.Name ends in a separator, so "C:\" gives
-							// "C:\EraseTemp"; a drive that is not ready throws here and is
-							// skipped.
-							if (MyProject.Computer.FileSystem.DirectoryExists(item.RootDirectory.Name + "EraseTemp"))
+							// EraseTemp at the drive's root, so "C:\" gives "C:\EraseTemp"; a drive
+							// that is not ready throws here and is skipped.
+							if (MyProject.Computer.FileSystem.DirectoryExists(System.IO.Path.Combine(item.RootDirectory.FullName, "EraseTemp")))
 							{
-								MyProject.Computer.FileSystem.DeleteDirectory(item.RootDirectory.Name + "EraseTemp", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently);
+								MyProject.Computer.FileSystem.DeleteDirectory(System.IO.Path.Combine(item.RootDirectory.FullName, "EraseTemp"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently);
 							}
 						}
 						catch (Exception e)
@@ -77,13 +76,16 @@ namespace FreeDisk
 		}
 
 
-		public string get_FilePath()
+		public string FilePath
 		{
-			return Path;
-		}
-		public void set_FilePath(string value)
-		{
-			Path = value;
+			get
+			{
+				return Path;
+			}
+			set
+			{
+				Path = value;
+			}
 		}
 
 		public virtual ToolStripMenuItem MenuItem

@@ -24,6 +24,7 @@ Public Class Shredder
         Fast = 0
         Intermittent = 1
         Dynamic = 2
+        Cryptographic = 3
     End Enum
     Public Event ProgressUpdate(ByVal Progress As ULong)
     Public Event MaximumProgressFound(ByVal MaxProgress As ULong)
@@ -39,6 +40,7 @@ Public Class Shredder
     Private MaximumProgress As ULong = 1
     Private CurrentProgress As ULong = 0
     Private Rand As New System.Random
+    Private CryptoRandom As New System.Security.Cryptography.RNGCryptoServiceProvider
     Private Stat As String = ""
     Private Errors As ULong = 0
     Private Stopping As Boolean = False
@@ -102,8 +104,6 @@ Public Class Shredder
             DirectoryInfo.LastWriteTime = DirectoryTime
             DirectoryInfo.Refresh()
             My.Computer.FileSystem.RenameDirectory(Folder, StrDup(IO.Path.GetFileName(Folder).Length, "A"))
-            DirectoryInfo.Refresh()
-            DirectoryInfo.Delete()
         Catch ex As Exception
             RaiseEvent ErrorOccured("Attribute overwrite failed.")
             Errors = Errors + 1
@@ -111,7 +111,7 @@ Public Class Shredder
         Try
             ' The DeleteDirectory calls permanently remove the renamed folder, or the original
             ' folder if the rename did not happen.
-            If My.Computer.FileSystem.DirectoryExists(IO.Path.GetDirectoryName(Folder) & "\" & StrDup(IO.Path.GetFileName(Folder).Length, "A")) Then My.Computer.FileSystem.DeleteDirectory(IO.Path.GetDirectoryName(Folder) & "\" & StrDup(IO.Path.GetFileName(Folder).Length, "A"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            If My.Computer.FileSystem.DirectoryExists(IO.Path.Combine(IO.Path.GetDirectoryName(Folder), StrDup(IO.Path.GetFileName(Folder).Length, "A"))) Then My.Computer.FileSystem.DeleteDirectory(IO.Path.Combine(IO.Path.GetDirectoryName(Folder), StrDup(IO.Path.GetFileName(Folder).Length, "A")), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             If My.Computer.FileSystem.DirectoryExists(Folder) Then My.Computer.FileSystem.DeleteDirectory(Folder, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         Catch ex As Exception
             RaiseEvent ErrorOccured("Could not delete folder " & Folder & ".")
@@ -192,6 +192,8 @@ Public Class Shredder
                                 ' Next with an upper bound of 255 returns values from 0 to 254.
                                 Buffer(BytesCounter) = RandomNumbers.Next(0, 255)
                             Next
+                        ElseIf RandomType = RandomizationType.Cryptographic Then
+                            CryptoRandom.GetBytes(Buffer)
                         Else
                             If RandomType = RandomizationType.Intermittent Then Randomize()
                             RandomNumbers.NextBytes(Buffer)
@@ -264,10 +266,10 @@ Public Class Shredder
         Try
             ' This block removes the renamed file. The original path is also tried in case the
             ' rename did not happen.
-            If My.Computer.FileSystem.FileExists(IO.Path.GetDirectoryName(File) & "\" & StrDup(IO.Path.GetFileName(File).Length, "A")) Then
-                My.Computer.FileSystem.DeleteFile(IO.Path.GetDirectoryName(File) & "\" & StrDup(IO.Path.GetFileName(File).Length, "A"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            If My.Computer.FileSystem.FileExists(IO.Path.Combine(IO.Path.GetDirectoryName(File), StrDup(IO.Path.GetFileName(File).Length, "A"))) Then
+                FileIO.FileSystem.DeleteFile(IO.Path.Combine(IO.Path.GetDirectoryName(File), StrDup(IO.Path.GetFileName(File).Length, "A")), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             End If
-            If My.Computer.FileSystem.FileExists(File) Then My.Computer.FileSystem.DeleteFile(File, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            If My.Computer.FileSystem.FileExists(File) Then FileIO.FileSystem.DeleteFile(File, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         Catch ex As Exception
             If Maintask = True Then RaiseEvent ErrorOccured("File could not be deleted.")
             Errors = Errors + 1
@@ -283,9 +285,9 @@ Public Class Shredder
             Dim Counter As Integer = 0
             ' The array is sized from the file count before parsing. A missing folder throws here,
             ' and Algorthims is left as it was.
-            ReDim Algorthims(My.Computer.FileSystem.GetFiles(Application.StartupPath & "\ShredAlgorthims").Count - 1)
+            ReDim Algorthims(My.Computer.FileSystem.GetFiles(IO.Path.Combine(Application.StartupPath, "ShredAlgorthims")).Count - 1)
             ' The catch wraps the whole loop, so one bad file stops loading the remaining ones.
-            For Each File As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\ShredAlgorthims")
+            For Each File As String In My.Computer.FileSystem.GetFiles(IO.Path.Combine(Application.StartupPath, "ShredAlgorthims"))
                 Dim FileReader As New System.IO.StreamReader(File, System.Text.Encoding.UTF7)
                 Dim NewAlgorthim As New ShredAlgorthim
                 ' Layout: the first line is the name. After that, each value is one character

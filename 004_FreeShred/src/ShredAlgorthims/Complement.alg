@@ -1,0 +1,2 @@
+Pattern, Complement, Random (3 passes)
++AAMAAQAC-U+AKoAAgAA-

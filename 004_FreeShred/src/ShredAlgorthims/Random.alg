@@ -1,0 +1,2 @@
+Random Data (1 pass)
++AAEAAA-

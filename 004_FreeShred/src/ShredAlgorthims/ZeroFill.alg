@@ -1,0 +1,2 @@
+Zero Fill (1 pass)
++AAEAAQABAAA-

@@ -30,6 +30,12 @@ Public Class ShredTests
     Implements IDisposable
     Private ReadOnly Work As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
 
+    ' Starts Mono's timer thread now: xunit's runner makes its first timer as the process
+    ' exits, and Mono crashes (SIGABRT) when it must start that thread during shutdown.
+    Shared Sub New()
+        Threading.Tasks.Task.Delay(1).Wait()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(Work, True)
     End Sub

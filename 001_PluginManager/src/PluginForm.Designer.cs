@@ -32,7 +32,7 @@ namespace PluginManager
             this.PluginList.Location = new System.Drawing.Point(3, 3);
             this.PluginList.MultiSelect = false;
             this.PluginList.Name = "PluginList";
-            this.PluginList.Size = new System.Drawing.Size(478, 160);
+            this.PluginList.Size = new System.Drawing.Size(598, 160);
             this.PluginList.TabIndex = 0;
             this.PluginList.View = System.Windows.Forms.View.Details;
             //
@@ -49,11 +49,11 @@ namespace PluginManager
             // FileColumn
             //
             this.FileColumn.Text = "File";
-            this.FileColumn.Width = 220;
+            this.FileColumn.Width = 340;
             //
             // UnloadButton
             //
-            this.UnloadButton.Location = new System.Drawing.Point(406, 169);
+            this.UnloadButton.Location = new System.Drawing.Point(526, 169);
             this.UnloadButton.Name = "UnloadButton";
             this.UnloadButton.Size = new System.Drawing.Size(75, 23);
             this.UnloadButton.TabIndex = 1;
@@ -64,7 +64,7 @@ namespace PluginManager
             //
             this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.ClientSize = new System.Drawing.Size(484, 195);
+            this.ClientSize = new System.Drawing.Size(604, 195);
             this.Controls.Add(this.UnloadButton);
             this.Controls.Add(this.PluginList);
             this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow;

@@ -38,9 +38,11 @@ namespace PluginManager
             PluginList.Items.Remove(Item);
         }
 
-        // Hidden, not closed, so the menu entry can show it again.
+        // Hidden, not closed, so the menu entry can show it again; a close by the owner or at
+        // shutdown goes through.
         private void PluginForm_FormClosing(object sender, FormClosingEventArgs e)
         {
+            if (e.CloseReason != CloseReason.UserClosing) return;
             Hide();
             e.Cancel = true;
         }

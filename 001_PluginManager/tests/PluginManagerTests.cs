@@ -41,7 +41,10 @@ namespace PluginManager.Tests
             Assert.False(Manager.Visible);
             MenuItem("Plugin Manager").PerformClick();
             Assert.True(Manager.Visible);
-            Window.Close();
+            // Only a user's close is turned into a hide: the open window lets the program exit.
+            var Exiting = new System.ComponentModel.CancelEventArgs();
+            Application.Exit(Exiting);
+            Assert.False(Exiting.Cancel);
         }
     }
 }

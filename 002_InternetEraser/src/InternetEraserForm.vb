@@ -66,9 +66,11 @@ Public Class InternetEraserForm
 
    
     ''' <summary>
-    ''' Cancelling the close keeps this instance alive so the plugin's menu entry can show it again.
+    ''' Cancelling a user's close keeps this instance alive so the plugin's menu entry can show it
+    ''' again; a close by the owner or at shutdown goes through.
     ''' </summary>
     Private Sub InternetEraserForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         Me.Hide()
         e.Cancel = True
     End Sub

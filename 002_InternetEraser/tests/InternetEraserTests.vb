@@ -36,7 +36,10 @@ Public Class InternetEraserTests
             Assert.False(Eraser.Visible)
             MenuItem.PerformClick()
             Assert.True(Eraser.Visible)
-            Window.Close()
+            ' Only a user's close is turned into a hide: the open window lets the program exit.
+            Dim Exiting As New ComponentModel.CancelEventArgs
+            Application.Exit(Exiting)
+            Assert.False(Exiting.Cancel)
         Finally
             If Directory.Exists(History) Then Directory.Delete(History, True)
             Directory.Delete(Cookies, True)

@@ -79,9 +79,11 @@ namespace FreeDisk
 			EraseButton.Text = "Erase";
 		}
 
-		// Hidden, not closed, so the menu entry can show it again.
+		// Hidden, not closed, so the menu entry can show it again; a close by the owner or at
+		// shutdown goes through.
 		private void FDEraseForm_FormClosing(object sender, FormClosingEventArgs e)
 		{
+			if (e.CloseReason != CloseReason.UserClosing) return;
 			Hide();
 			e.Cancel = true;
 		}

@@ -61,6 +61,10 @@ namespace FreeDisk.Tests
             Assert.Equal(Progress.Maximum, Progress.Value);
             Assert.False(Directory.Exists(EraseTemp));
             Assert.Equal(FreeSpace, new DriveInfo(Mount).AvailableFreeSpace);
+            // Only a user's close is turned into a hide: the open window lets the program exit.
+            var Exiting = new System.ComponentModel.CancelEventArgs();
+            Application.Exit(Exiting);
+            Assert.False(Exiting.Cancel);
 
             Directory.CreateDirectory(Path.Combine(EraseTemp, "left"));
             FreeShred.Plugins.Plugins.First(Plugin => Plugin.Name() == "Free Disk Space Cleaner").Close();

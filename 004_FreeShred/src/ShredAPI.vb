@@ -104,6 +104,9 @@ Public Class Shredder
             DirectoryInfo.LastWriteTime = DirectoryTime
             DirectoryInfo.Refresh()
             My.Computer.FileSystem.RenameDirectory(Folder, StrDup(IO.Path.GetFileName(Folder).Length, "A"))
+            DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(IO.Path.Combine(IO.Path.GetDirectoryName(Folder), StrDup(IO.Path.GetFileName(Folder).Length, "A")))
+            DirectoryInfo.Refresh()
+            DirectoryInfo.Delete()
         Catch ex As Exception
             RaiseEvent ErrorOccured("Attribute overwrite failed.")
             Errors = Errors + 1
@@ -217,6 +220,7 @@ Public Class Shredder
                         FileStream.Write(Buffer, 0, Buffer.Count())
                     End If
                     BufferProgress = BufferProgress + 1
+                    CurrentProgress = BufferProgress
                     RaiseEvent ProgressUpdate(BufferProgress)
                     ' This keeps the UI responsive so a StopShred call can set Stopping between
                     ' chunks.
@@ -238,6 +242,7 @@ Public Class Shredder
             Catch ex2 As Exception
                 Errors = Errors + 1
             End Try
+            CurrentProgress = 0
             RaiseEvent ProgressUpdate(0)
             If SupressMessages = False Then MsgBox("Could not overwrite file.", MsgBoxStyle.Critical, "ERROR")
             If Maintask = True Then RaiseEvent WipeFinished()
@@ -288,33 +293,34 @@ Public Class Shredder
             ReDim Algorthims(My.Computer.FileSystem.GetFiles(IO.Path.Combine(Application.StartupPath, "ShredAlgorthims")).Count - 1)
             ' The catch wraps the whole loop, so one bad file stops loading the remaining ones.
             For Each File As String In My.Computer.FileSystem.GetFiles(IO.Path.Combine(Application.StartupPath, "ShredAlgorthims"))
-                Dim FileReader As New System.IO.StreamReader(File, System.Text.Encoding.UTF7)
-                Dim NewAlgorthim As New ShredAlgorthim
-                ' Layout: the first line is the name. After that, each value is one character
-                ' whose code is the number: pass count, then per pass a type, and for ByteData a
-                ' byte count followed by that many byte values.
-                NewAlgorthim.Name = FileReader.ReadLine()
-                NewAlgorthim.PassNumber = FileReader.Read()
-                ReDim NewAlgorthim.Pass(NewAlgorthim.PassNumber - 1)
-                Dim PassCounter, ByteCounter As Integer
-                For PassCounter = 0 To NewAlgorthim.PassNumber - 1
-                    NewAlgorthim.Pass(PassCounter).Type = FileReader.Read
-                    If NewAlgorthim.Pass(PassCounter).Type = PassType.ByteData Then
-                        NewAlgorthim.Pass(PassCounter).ByteCount = FileReader.Read
-                        ReDim NewAlgorthim.Pass(PassCounter).Bytes(NewAlgorthim.Pass(PassCounter).ByteCount - 1)
-                        For ByteCounter = 0 To NewAlgorthim.Pass(PassCounter).ByteCount - 1
-                            NewAlgorthim.Pass(PassCounter).Bytes(ByteCounter) = FileReader.Read
-                        Next
-                    Else
-                        ' Non-pattern passes get a one-element Bytes array, so Bytes is never
-                        ' Nothing.
-                        ReDim NewAlgorthim.Pass(PassCounter).Bytes(0)
-                    End If
-                Next
-                Stat = "Refreshing the algorthim list...  FOUND " & NewAlgorthim.Name
-                RaiseEvent AlgorthimFound(NewAlgorthim)
-                Algorthims(Counter) = NewAlgorthim
-                Counter = Counter + 1
+                Using FileReader As New System.IO.StreamReader(File, System.Text.Encoding.UTF7)
+                    Dim NewAlgorthim As New ShredAlgorthim
+                    ' Layout: the first line is the name. After that, each value is one character
+                    ' whose code is the number: pass count, then per pass a type, and for ByteData a
+                    ' byte count followed by that many byte values.
+                    NewAlgorthim.Name = FileReader.ReadLine()
+                    NewAlgorthim.PassNumber = FileReader.Read()
+                    ReDim NewAlgorthim.Pass(NewAlgorthim.PassNumber - 1)
+                    Dim PassCounter, ByteCounter As Integer
+                    For PassCounter = 0 To NewAlgorthim.PassNumber - 1
+                        NewAlgorthim.Pass(PassCounter).Type = FileReader.Read
+                        If NewAlgorthim.Pass(PassCounter).Type = PassType.ByteData Then
+                            NewAlgorthim.Pass(PassCounter).ByteCount = FileReader.Read
+                            ReDim NewAlgorthim.Pass(PassCounter).Bytes(NewAlgorthim.Pass(PassCounter).ByteCount - 1)
+                            For ByteCounter = 0 To NewAlgorthim.Pass(PassCounter).ByteCount - 1
+                                NewAlgorthim.Pass(PassCounter).Bytes(ByteCounter) = FileReader.Read
+                            Next
+                        Else
+                            ' Non-pattern passes get a one-element Bytes array, so Bytes is never
+                            ' Nothing.
+                            ReDim NewAlgorthim.Pass(PassCounter).Bytes(0)
+                        End If
+                    Next
+                    Stat = "Refreshing the algorthim list...  FOUND " & NewAlgorthim.Name
+                    RaiseEvent AlgorthimFound(NewAlgorthim)
+                    Algorthims(Counter) = NewAlgorthim
+                    Counter = Counter + 1
+                End Using
             Next
         Catch ex As Exception
             RaiseEvent ErrorOccured("Refreshing algorthim list failed.")

@@ -77,7 +77,7 @@ namespace PluginManager
                 // the existing window forward.
                 Manager.Show(FreeShred.Plugins.MainForm);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 Manager.Activate();
             }

@@ -1,10 +1,8 @@
 using System;
-using System.Collections.Generic;
 using System.Windows.Forms;
 using System.IO;
 using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 
 using FreeDisk.My;
 
@@ -35,43 +33,25 @@ namespace FreeDisk
 			FDSE.Dispose();
 			try
 			{
-				IEnumerator<DriveInfo> enumerator = default;
-				try
+				foreach (DriveInfo item in MyProject.Computer.FileSystem.Drives)
 				{
-					enumerator = MyProject.Computer.FileSystem.Drives.GetEnumerator();
-					while (enumerator.MoveNext())
+					try
 					{
-						var item = enumerator.Current;
-						try
+						// EraseTemp at the drive's root, so "C:\" gives "C:\EraseTemp"; a drive
+						// that is not ready throws here and is skipped.
+						if (MyProject.Computer.FileSystem.DirectoryExists(System.IO.Path.Combine(item.RootDirectory.FullName, "EraseTemp")))
 						{
-							// EraseTemp at the drive's root, so "C:\" gives "C:\EraseTemp"; a drive
-							// that is not ready throws here and is skipped.
-							if (MyProject.Computer.FileSystem.DirectoryExists(System.IO.Path.Combine(item.RootDirectory.FullName, "EraseTemp")))
-							{
-								MyProject.Computer.FileSystem.DeleteDirectory(System.IO.Path.Combine(item.RootDirectory.FullName, "EraseTemp"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently);
-							}
-						}
-						catch (Exception e)
-						{
-							// Per-drive errors are recorded and cleared so one failing drive never
-							// stops cleanup of the rest.
-							ProjectData.SetProjectError(e);
-							ProjectData.ClearProjectError();
+							MyProject.Computer.FileSystem.DeleteDirectory(System.IO.Path.Combine(item.RootDirectory.FullName, "EraseTemp"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently);
 						}
 					}
-				}
-				finally
-				{
-					if (enumerator != null)
+					catch (Exception)
 					{
-						enumerator.Dispose();
+						// One failing drive never stops cleanup of the rest.
 					}
 				}
 			}
-			catch (Exception e)
+			catch (Exception)
 			{
-				ProjectData.SetProjectError(e);
-				ProjectData.ClearProjectError();
 			}
 		}
 
@@ -143,13 +123,11 @@ namespace FreeDisk
 			{
 				FDSE.Show(FreeShred.Plugins.MainForm);
 			}
-			catch (Exception ex)
+			catch (Exception)
 			{
-				ProjectData.SetProjectError(ex);
 				// If Show throws, the window is treated as already open and brought to the front
 				// instead.
 				FDSE.Activate();
-				ProjectData.ClearProjectError();
 			}
 		}
 	}
